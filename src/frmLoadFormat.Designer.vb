@@ -169,7 +169,7 @@ Partial Class frmLoadFormat
         Me.Label2.Name = "Label2"
         Me.Label2.Size = New System.Drawing.Size(225, 13)
         Me.Label2.TabIndex = 49
-        Me.Label2.Text = "※ ドラッグ&ドロップはできません。(調査中...)"
+        Me.Label2.Text = "※ ドラッグ&&ドロップでも追加できます。"
         '
         'frmLoadFormat
         '

@@ -126,7 +126,6 @@ Public Class frmLoadFormat
         Dim attr As FileAttributes
         Dim astrTemp() As String
         '=== ドロップされたデータがファイル名の配列であるかを調べる
-        attr = System.IO.File.GetAttributes("C:\")
         astrTemp = e.Data.GetData(DataFormats.FileDrop)
         Dim strTemp As String = ""
         Dim strExtendName As String = ""
