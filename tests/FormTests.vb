@@ -9,7 +9,16 @@ Public Class FormTests
     Private ReadOnly mstrSettingPath As String = basFile.pGetPath2GalratecAppSettingExeRoute()
     Private ReadOnly mstrTemplatePath As String = IO.Path.Combine(IO.Path.GetTempPath(), "velbeRex tests " & Guid.NewGuid().ToString("N"))
 
+    ''' <summary>Answers each modal dialog; one that a test does not expect is cancelled, so it cannot hang the run.</summary>
+    Private mactAnswer As Action(Of Form) = Sub(dlg) dlg.DialogResult = DialogResult.Cancel
+    Private ReadOnly mobjTimer As New Timer With {.Interval = 100}
+
     Sub New()
+        AddHandler mobjTimer.Tick, Sub()
+                                       Dim dlg As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Modal)
+                                       If dlg IsNot Nothing Then mactAnswer(dlg)
+                                   End Sub
+        mobjTimer.Start()
         For Each strFile As String In IO.Directory.GetFiles(mstrSettingPath)
             IO.File.Delete(strFile)
         Next
@@ -19,6 +28,7 @@ Public Class FormTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        mobjTimer.Dispose()
         For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList()
             frm.Dispose()
         Next
@@ -41,19 +51,6 @@ Public Class FormTests
     ''' <summary>The entry that 書式ファイルの追加 makes for a file.</summary>
     Private Function AddedEntry(strPathFile As String) As String
         Return IO.Path.GetFileName(strPathFile) & Space(100) & vbTab & strPathFile
-    End Function
-
-    ''' <summary>Answers the next modal dialog with act, once it is shown.</summary>
-    Private Function Answer(act As Action(Of Form)) As Timer
-        Dim objTimer As New Timer With {.Interval = 100}
-        AddHandler objTimer.Tick, Sub()
-                                      Dim dlg As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Modal)
-                                      If dlg Is Nothing Then Return
-                                      objTimer.Stop()
-                                      act(dlg)
-                                  End Sub
-        objTimer.Start()
-        Return objTimer
     End Function
 
     Private Shared Function MessageText(dlg As Form) As String
@@ -85,12 +82,11 @@ Public Class FormTests
         Dim strPathFile As String = NewTemplate("a.pptx")
         Dim frm = OpenForm()
         Dim strFilter As String = Nothing
-        Using Answer(Sub(dlg)
+        mactAnswer = Sub(dlg)
                          strFilter = dlg.Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDownList).Text
                          ChooseFile(dlg, strPathFile)
-                     End Sub)
-            frm.cmdFileAdd.PerformClick()
-        End Using
+                     End Sub
+        frm.cmdFileAdd.PerformClick()
         Assert.Equal("pptx,ppt,potx", strFilter)
         Assert.Equal({AddedEntry(strPathFile)}, frm.lstFile.Items.Cast(Of String))
         Assert.Equal(0, frm.lstFile.SelectedIndex)
@@ -101,15 +97,12 @@ Public Class FormTests
     <Fact>
     Sub AddTemplate_CancelOrTheSameFileAddsNothing()
         Dim frm = OpenForm()
-        Using Answer(Sub(dlg) dlg.DialogResult = DialogResult.Cancel)
-            frm.cmdFileAdd.PerformClick()
-        End Using
+        frm.cmdFileAdd.PerformClick() ' cancelled, as an unexpected dialog is
         Assert.Equal(0, frm.lstFile.Items.Count)
         Dim strPathFile As String = NewTemplate("a.pptx")
         frm.lstFile.Items.Add(AddedEntry(strPathFile))
-        Using Answer(Sub(dlg) ChooseFile(dlg, strPathFile))
-            frm.cmdFileAdd.PerformClick()
-        End Using
+        mactAnswer = Sub(dlg) ChooseFile(dlg, strPathFile)
+        frm.cmdFileAdd.PerformClick()
         Assert.Equal(1, frm.lstFile.Items.Count)
     End Sub
 
@@ -128,14 +121,14 @@ Public Class FormTests
         Dim cases = {({NewTemplate("a.pptx"), NewTemplate("b.pptx")}, "複数は設定できません."),
                      ({mstrTemplatePath}, "フォルダは追加できません."),
                      ({NewTemplate("c.txt")}, "拡張子 pptx 以外は追加できません.")}
+        Dim strText As String = Nothing
+        mactAnswer = Sub(dlg)
+                         strText = MessageText(dlg)
+                         dlg.DialogResult = DialogResult.OK
+                     End Sub
         For Each c In cases
-            Dim strText As String = Nothing
-            Using Answer(Sub(dlg)
-                             strText = MessageText(dlg)
-                             dlg.DialogResult = DialogResult.OK
-                         End Sub)
-                Drop(frm, c.Item1)
-            End Using
+            strText = Nothing
+            Drop(frm, c.Item1)
             Assert.Equal(c.Item2, strText)
             Assert.Equal(0, frm.lstFile.Items.Count)
         Next
@@ -194,15 +187,16 @@ Public Class FormTests
     Sub Delete_AsksAndRemovesOnYesOnly()
         Dim frm = OpenForm()
         frm.lstFile.Items.Add(AddedEntry("/t/a.pptx"))
-        For Each objAnswer As DialogResult In {DialogResult.No, DialogResult.Yes}
+        Dim strText As String = Nothing
+        Dim objAnswer As DialogResult
+        mactAnswer = Sub(dlg)
+                         strText = MessageText(dlg)
+                         dlg.DialogResult = objAnswer
+                     End Sub
+        For Each objAnswer In {DialogResult.No, DialogResult.Yes}
             frm.lstFile.SelectedIndex = 0
-            Dim strText As String = Nothing
-            Using Answer(Sub(dlg)
-                             strText = MessageText(dlg)
-                             dlg.DialogResult = objAnswer
-                         End Sub)
-                frm.cmdDelSelectOn.PerformClick()
-            End Using
+            strText = Nothing
+            frm.cmdDelSelectOn.PerformClick()
             Assert.Equal("選択を削除します.", strText)
             Assert.Equal(If(objAnswer = DialogResult.No, 1, 0), frm.lstFile.Items.Count)
         Next
