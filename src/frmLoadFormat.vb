@@ -127,6 +127,7 @@ Public Class frmLoadFormat
         Dim astrTemp() As String
         '=== ドロップされたデータがファイル名の配列であるかを調べる
         astrTemp = e.Data.GetData(DataFormats.FileDrop)
+        If astrTemp Is Nothing Then GoTo RET1
         Dim strTemp As String = ""
         Dim strExtendName As String = ""
         Application.DoEvents()

@@ -132,6 +132,12 @@ Public Class FormTests
             Assert.Equal(c.Item2, strText)
             Assert.Equal(0, frm.lstFile.Items.Count)
         Next
+        ' Dropped text holds no file names: nothing is asked or added.
+        strText = Nothing
+        Dim objArgs As New DragEventArgs(New DataObject(DataFormats.Text, "a.pptx"), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy)
+        GetType(frmLoadFormat).GetMethod("lstFile_DragDrop", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, {frm.lstFile, objArgs})
+        Assert.Null(strText)
+        Assert.Equal(0, frm.lstFile.Items.Count)
     End Sub
 
     <Fact>
