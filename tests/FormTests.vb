@@ -64,7 +64,10 @@ Public Class FormTests
     End Sub
 
     Private Sub Drop(frm As frmLoadFormat, ParamArray astrPathFile() As String)
-        Dim objData As New DataObject(DataFormats.FileDrop, astrPathFile)
+        DropData(frm, New DataObject(DataFormats.FileDrop, astrPathFile))
+    End Sub
+
+    Private Sub DropData(frm As frmLoadFormat, objData As DataObject)
         Dim objArgs As New DragEventArgs(objData, 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy)
         GetType(frmLoadFormat).GetMethod("lstFile_DragDrop", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, {frm.lstFile, objArgs})
     End Sub
@@ -134,8 +137,7 @@ Public Class FormTests
         Next
         ' Dropped text holds no file names: nothing is asked or added.
         strText = Nothing
-        Dim objArgs As New DragEventArgs(New DataObject(DataFormats.Text, "a.pptx"), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy)
-        GetType(frmLoadFormat).GetMethod("lstFile_DragDrop", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, {frm.lstFile, objArgs})
+        DropData(frm, New DataObject(DataFormats.Text, "a.pptx"))
         Assert.Null(strText)
         Assert.Equal(0, frm.lstFile.Items.Count)
     End Sub
