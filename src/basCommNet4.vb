@@ -13,7 +13,7 @@ Module basCommNet4
         Dim iTime As Long
         Dim i As Long
 
-        iTime = CLng(mSec - 1)
+        iTime = mSec - 1
         ' Sleeps in 10 ms steps, rounding up: 25 ms gives three steps (30 ms); zero or less never
         ' sleeps.
         For i = 0 To iTime Step 10
@@ -26,13 +26,11 @@ Module basCommNet4
     End Sub
 
     Public Function pURLDecode(strIn As String) As String
-        Dim stmp As String
         ' The input stays the result if decoding throws.
         pURLDecode = strIn
 
         Try
-            stmp = System.Net.WebUtility.UrlDecode(strIn)
-            pURLDecode = stmp
+            pURLDecode = System.Net.WebUtility.UrlDecode(strIn)
         Catch ex As Exception
 
         End Try
