@@ -76,7 +76,7 @@ Public Class frmLoadFormat
         If strPathFile.Length = 0 Then Return
         ' Entry layout is name, 100 spaces, Tab, full path. For example, "a.pptx" + 100 spaces +
         ' Tab + "C:\t\a.pptx".
-        Dim s As String = basFile.pGetFilePathName2FileNameNet(strPathFile) & mSPACE100 & Chr(9) & strPathFile
+        Dim s As String = basFile.pGetFilePathName2FileNameNet(strPathFile) & mSPACE100 & ControlChars.Tab & strPathFile
         basCommForm.pAddListBoxItem(s, lstFile, True, False, True, False, False, False, True)
     End Sub
 
@@ -112,7 +112,7 @@ Public Class frmLoadFormat
         ' The tooltip shows the folder of the stored path. An entry without a Tab shows its whole
         ' trimmed text.
         Dim strIn As String = lstFile.Text.Trim
-        Dim astr() As String = strIn.Split(Chr(9))
+        Dim astr() As String = strIn.Split(ControlChars.Tab)
         Dim strPathFile As String = ""
         If astr.Length <= 1 Then
             strPathFile = astr(0).Trim()
@@ -146,7 +146,7 @@ Public Class frmLoadFormat
                 Case "pptx", "ppt", "potx"
                     ' Here the padding comes after the Tab, so the path field starts with spaces;
                     ' GetSelectFileFull trims them off.
-                    strTemp = basFile.pGetFilePathName2FileNameNet(astrTemp(0)) & Chr(9) & mSPACE100 & astrTemp(0)
+                    strTemp = basFile.pGetFilePathName2FileNameNet(astrTemp(0)) & ControlChars.Tab & mSPACE100 & astrTemp(0)
                     Call basCommForm.pAddListBoxItem(strTemp, lstFile, True, False, True, False, False, False, True)
                 Case Else
                     errMsg = "拡張子 pptx 以外は追加できません."
@@ -175,7 +175,7 @@ RET1:
     ''' </summary>
     Private Function GetSelectFileFull(strIn As String) As String
         Dim retstr As String = strIn
-        Dim astr() As String = strIn.Split(Chr(9))
+        Dim astr() As String = strIn.Split(ControlChars.Tab)
         Try
             If astr.Length > 1 Then
                 retstr = astr(1).Trim
