@@ -60,12 +60,10 @@ Public Class frmLoadFormat
         End If
         If lstFile.SelectedIndex = -1 Then Return
         Dim strmsg As String = "選択を削除します."
-        Dim iRet As MsgBoxResult = MsgBoxResult.No
+        Dim iRet As DialogResult = DialogResult.No
         Try
             iRet = MessageBox.Show(Me, strmsg, "確認", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
-            ' MessageBox.Show returns a DialogResult; DialogResult.No and MsgBoxResult.No both
-            ' have the value 7, so this comparison matches.
-            If iRet = MsgBoxResult.No Then Return
+            If iRet = DialogResult.No Then Return
             lstFile.Items.RemoveAt(lstFile.SelectedIndex)
         Catch ex As Exception
         End Try
