@@ -194,11 +194,7 @@ RET1:
         Dim strPathFile As String
         Dim strRead As String
         Dim ix As Integer = 0
-        Dim dblWidth As Double = 0
-        Dim strLabel As String = ""
-        Dim dblFactor As Double = 0
         Dim strRes As String = ""
-        Dim bolFound As Boolean = False
         strPathFile = basFile.pAdd_PathFile(strRootPath, Me.Name & "_Files.ini")
         If bolGet = basComm.eGetSave.eGet Then
             Call lstFile.Items.Clear()
